@@ -1,0 +1,12 @@
+Namespace lftpgui
+Public Class webfrm
+
+    Private Sub BackButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackButton.Click
+        ' Hide keeps the form and its loaded page for the next Show.
+        Me.Hide()
+
+    End Sub
+
+
+End Class
+End Namespace
