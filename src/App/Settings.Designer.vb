@@ -45,7 +45,7 @@ Namespace App
          Global.System.Configuration.DefaultSettingValueAttribute("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=|DataDirectory|\server.mdb")>  _
         Public ReadOnly Property ServerConnectionString() As String
             Get
-                Return CType(Me("serverConnectionString"),String)
+                Return CType(Me("ServerConnectionString"),String)
             End Get
         End Property
     End Class

@@ -15,7 +15,7 @@ Public Class MacLicense
 
     Public Function IsSerialValid() As Boolean
         Dim key As Object = ComputeLicenseKey()
-        Dim serial As Object = FileIO.ReadAllText(SERIAL)
+        Dim serial As Object = FileIO.ReadAllText(MacLicense.SERIAL)
         Dim ser As Object = Replace(serial, vbCrLf, "")
         If key <> ser Then
             Return False

@@ -121,7 +121,7 @@ Partial Class main
         '
         'Timer1
         '
-        Me.Timer1.Enabled = True
+        Me.Timer1.Enabled = False
         Me.Timer1.Interval = 1000
         '
         'ListBox1

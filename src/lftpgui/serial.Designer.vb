@@ -1,6 +1,6 @@
 Namespace lftpgui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class serial
+Partial Class RegistrationForm
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。

@@ -1,5 +1,5 @@
 Namespace lftpgui
-Public Class serial
+Public Class RegistrationForm
 
 
     Public Sub setnumber()

@@ -1,6 +1,6 @@
 Namespace lftpgui
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class webfrm
+Partial Class SubmitForm
     Inherits System.Windows.Forms.Form
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -24,7 +24,7 @@ Partial Class webfrm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.BackButton = New System.Windows.Forms.Button
-        Me.Browser = New System.Windows.Forms.WebBrowser
+        Me.SubmitBrowser = New System.Windows.Forms.WebBrowser
         Me.SuspendLayout()
         '
         'BackButton
@@ -36,13 +36,13 @@ Partial Class webfrm
         Me.BackButton.Text = "戻る"
         Me.BackButton.UseVisualStyleBackColor = True
         '
-        'Browser
+        'SubmitBrowser
         '
-        Me.Browser.Location = New System.Drawing.Point(15, 55)
-        Me.Browser.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.Browser.Name = "WebBrowser1"
-        Me.Browser.Size = New System.Drawing.Size(721, 588)
-        Me.Browser.TabIndex = 1
+        Me.SubmitBrowser.Location = New System.Drawing.Point(15, 55)
+        Me.SubmitBrowser.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.SubmitBrowser.Name = "WebBrowser1"
+        Me.SubmitBrowser.Size = New System.Drawing.Size(721, 588)
+        Me.SubmitBrowser.TabIndex = 1
         '
         'webfrm
         '
@@ -50,7 +50,7 @@ Partial Class webfrm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(748, 667)
-        Me.Controls.Add(Me.Browser)
+        Me.Controls.Add(Me.SubmitBrowser)
         Me.Controls.Add(Me.BackButton)
         Me.Name = "webfrm"
         Me.Text = "webfrm"
@@ -58,6 +58,6 @@ Partial Class webfrm
 
     End Sub
     Friend WithEvents BackButton As System.Windows.Forms.Button
-    Friend WithEvents Browser As System.Windows.Forms.WebBrowser
+    Friend WithEvents SubmitBrowser As System.Windows.Forms.WebBrowser
 End Class
 End Namespace

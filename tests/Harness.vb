@@ -1,0 +1,117 @@
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Runs the program as it runs itself: its forms on one UI thread, started from its own folder
+''' with a fresh server.mdb, and the dialogs it opens answered as a user would.
+''' </summary>
+Module Harness
+    ''' <summary>What each open dialog is answered with, by the name of its form class.</summary>
+    Public Answers As New Dictionary(Of String, Action(Of Form))
+    ''' <summary>The texts of the message boxes shown so far.</summary>
+    Public Messages As New List(Of String)
+
+    Public ReadOnly Property Folder() As String
+        Get
+            Return AppDomain.CurrentDomain.BaseDirectory
+        End Get
+    End Property
+
+    ''' <summary>Runs body on a UI thread of its own, so My.Forms gives it new forms.</summary>
+    Public Sub OnUiThread(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim ui As New Thread(Sub()
+                                 Dim answerer As New System.Windows.Forms.Timer With {.Interval = 50}
+                                 AddHandler answerer.Tick, Sub() AnswerDialogs()
+                                 answerer.Start()
+                                 Try
+                                     body()
+                                 Catch ex As Exception
+                                     failure = ex
+                                 Finally
+                                     answerer.Dispose()
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                         f.Dispose()
+                                     Next
+                                 End Try
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        If Not ui.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the UI thread did not finish")
+        If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
+    End Sub
+
+    Private Sub AnswerDialogs()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Dim kind As String = f.GetType().Name
+            If kind = "MessageBoxForm" Then
+                Messages.Add(MessageText(f))
+                f.Close()
+            ElseIf Answers.ContainsKey(kind) AndAlso f.Visible Then
+                Dim answer = Answers(kind)
+                Answers.Remove(kind)
+                answer(f)
+            End If
+        Next
+    End Sub
+
+    Private Function MessageText(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>
+    ''' A fresh working folder: the program's own, with an empty server.mdb made from the schema
+    ''' that ships, and empty cmd and replace folders.
+    ''' </summary>
+    Public Sub FreshFolder()
+        Environment.CurrentDirectory = Folder
+        IO.File.Delete("server.mdb")
+        For Each name In {"cmd", "replace"}
+            If IO.Directory.Exists(name) Then IO.Directory.Delete(name, True)
+            IO.Directory.CreateDirectory(name)
+        Next
+        Sql(IO.File.ReadAllText("server.sql"), False)
+        Answers.Clear()
+        Messages.Clear()
+    End Sub
+
+    ''' <summary>Runs SQL on server.mdb; with query, returns the rows it reads.</summary>
+    Public Function Sql(ByVal text As String, Optional ByVal query As Boolean = True) As List(Of Object())
+        Dim rows As New List(Of Object())
+        Using conn As New SqliteConnection("Data Source=" & IO.Path.Combine(Folder, "server.mdb"))
+            conn.Open()
+            Using cmd = conn.CreateCommand()
+                cmd.CommandText = text
+                If Not query Then
+                    cmd.ExecuteNonQuery()
+                    Return rows
+                End If
+                Using reader = cmd.ExecuteReader()
+                    While reader.Read()
+                        Dim row(reader.FieldCount - 1) As Object
+                        reader.GetValues(row)
+                        rows.Add(row)
+                    End While
+                End Using
+            End Using
+        End Using
+        Return rows
+    End Function
+
+    ''' <summary>
+    ''' Starts the main window as the program does; the registration dialog that the trial start
+    ''' opens is closed, as a user without a serial would.
+    ''' </summary>
+    Public Function StartMain() As lftpgui.main
+        Answers("RegistrationForm") = Sub(f) f.Close()
+        Dim window = My.MyProject.Forms.main
+        window.Show()
+        Application.DoEvents()
+        Return window
+    End Function
+
+    ''' <summary>The grid's rows as (id, 有効, サーバ名).</summary>
+    Public Function GridRows(ByVal window As lftpgui.main) As List(Of Object())
+        Return window.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) New Object() {r.Cells(0).Value, r.Cells(1).Value, r.Cells(2).Value}).ToList()
+    End Function
+End Module
