@@ -10,6 +10,7 @@ Module Harness
     Public Answers As New Dictionary(Of String, Action(Of Form))
     ''' <summary>The texts of the message boxes shown so far.</summary>
     Public Messages As New List(Of String)
+    Private answered As New HashSet(Of Form)
 
     Public ReadOnly Property Folder() As String
         Get
@@ -30,27 +31,34 @@ Module Harness
                                      failure = ex
                                  Finally
                                      answerer.Dispose()
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     ' Hidden dialogs are not in OpenForms; left to the finalizer, they fail off their thread.
+                                     Dim held = My.MyProject.Forms.GetType().GetFields().Where(Function(fi) GetType(Form).IsAssignableFrom(fi.FieldType)).Select(Function(fi) DirectCast(fi.GetValue(My.MyProject.Forms), Form))
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Concat(held).Where(Function(o) o IsNot Nothing).ToList()
                                          f.Dispose()
                                      Next
                                  End Try
                              End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        If Not ui.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the UI thread did not finish")
+        If Not ui.Join(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("the UI thread did not finish")
         If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
     End Sub
 
     Private Sub AnswerDialogs()
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        ' One dialog a tick. An answer is posted, not run here: Mono's timer does not tick again
+        ' while its Tick runs, and an answer may open another dialog that needs the next ticks.
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.Visible AndAlso Not o.InvokeRequired).ToList()
             Dim kind As String = f.GetType().Name
             If kind = "MessageBoxForm" Then
-                Messages.Add(MessageText(f))
+                ' A box closed before it is fully shown stays open: it is closed again each tick.
+                If answered.Add(f) Then Messages.Add(MessageText(f))
                 f.Close()
-            ElseIf Answers.ContainsKey(kind) AndAlso f.Visible Then
+                Exit Sub
+            ElseIf Answers.ContainsKey(kind) Then
                 Dim answer = Answers(kind)
                 Answers.Remove(kind)
-                answer(f)
+                f.BeginInvoke(answer, f)
+                Exit Sub
             End If
         Next
     End Sub

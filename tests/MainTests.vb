@@ -11,7 +11,148 @@ Public Class MainTests
                        Dim window = StartMain()
                        Assert.False(Answers.ContainsKey("RegistrationForm"))
                        Assert.Equal({"すべて", "A", "B"}, window.ListBox1.Items.Cast(Of Object)().Select(Function(i) CStr(i)).ToArray())
-                       Assert.Equal({"a1", "b1"}, GridRows(window).Select(Function(r) CStr(r(2))).ToArray())
+                       Assert.Equal({"a1", "b1"}, Names(window))
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CategoryFilterShowsOnlyThatCategoryAndAllShowsEvery()
+        Sql("insert into list ([カテゴリ],[サーバ名]) values ('A','a1'), ('B','b1'), ('A','a2')")
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       window.ListBox1.SelectedItem = "A"
+                       Assert.Equal({"a1", "a2"}, Names(window))
+                       window.ListBox1.SelectedItem = "すべて"
+                       Assert.Equal(3, GridRows(window).Count)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClickOnEnabledFlipsItInTheDatabase()
+        Sql("insert into list ([カテゴリ],[サーバ名],[有効]) values ('A','a1',false), ('A','a2',true)")
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       ClickEnabled(window, 0)
+                       ClickEnabled(window, 1)
+                       Assert.Equal({True, False}, GridRows(window).Select(Function(r) CBool(r(1))).ToArray())
+                   End Sub)
+        Assert.Equal({True, False}, Enabled())
+    End Sub
+
+    <Fact>
+    Public Sub SelectAllAndDeselectAllKeepToTheCurrentCategory()
+        Sql("insert into list ([カテゴリ],[サーバ名]) values ('A','a1'), ('B','b1'), ('A','a2')")
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       window.ListBox1.SelectedItem = "A"
+                       window.SelectAllButton.PerformClick()
+                       Assert.All(GridRows(window), Sub(r) Assert.True(CBool(r(1))))
+                       Assert.Equal({True, False, True}, Enabled())
+                       window.ListBox1.SelectedItem = "すべて"
+                       window.SelectAllButton.PerformClick()
+                       window.ListBox1.SelectedItem = "B"
+                       window.DeselectAllButton.PerformClick()
+                   End Sub)
+        Assert.Equal({True, False, True}, Enabled())
+    End Sub
+
+    <Fact>
+    Public Sub NewServerOpensThePlaceholderAndSavingShowsItInTheGrid()
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       window.NewServerButton.PerformClick()
+                       Dim editor = My.MyProject.Forms.ServerEditForm
+                       Assert.True(editor.Visible)
+                       Assert.Equal("変更してください", editor.ServerNameTextBox.Text)
+                       Assert.Equal({"変更してください"}, Names(window))
+                       editor.CategoryTextBox.Text = "A"
+                       editor.ServerNameTextBox.Text = "site one"
+                       editor.SaveButton.PerformClick()
+                       Assert.Equal({"site one"}, Names(window))
+                   End Sub)
+        Assert.Equal({"A", "site one"}, Sql("select [カテゴリ],[サーバ名] from list").Single().Cast(Of String)().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickOpensTheRowAndSavingOrDeletingChangesIt()
+        Dim fields = {"A", "s1", "one.example", "ftp://localhost:2121", "user", "pass", "/one.example", "/tmp/one", "word"}
+        Sql("insert into list ([カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード]) values ('" & String.Join("','", fields) & "'), ('B','s2','','','','','','','')")
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       DoubleClickRow(window, 0)
+                       Dim editor = My.MyProject.Forms.ServerEditForm
+                       Dim boxes = {editor.CategoryTextBox, editor.ServerNameTextBox, editor.HttpTextBox, editor.FtpTextBox, editor.UserIdTextBox, editor.PasswordTextBox, editor.ServerRootTextBox, editor.LocalDirTextBox, editor.KeywordTextBox}
+                       Assert.Equal(fields, boxes.Select(Function(b) b.Text).ToArray())
+                       editor.ServerNameTextBox.Text = "renamed"
+                       editor.KeywordTextBox.Text = "other"
+                       editor.SaveButton.PerformClick()
+                       Assert.False(editor.Visible)
+                       Assert.Equal({"renamed", "s2"}, Names(window))
+                       Assert.Equal({"renamed", "other"}, Sql("select [サーバ名],[キーワード] from list where id=1").Single().Cast(Of String)().ToArray())
+                       DoubleClickRow(window, 1)
+                       My.MyProject.Forms.ServerEditForm.DeleteButton.PerformClick()
+                       Assert.Equal({"renamed"}, Names(window))
+                   End Sub)
+        Assert.Equal(1, Sql("select id from list").Count)
+    End Sub
+
+    <Fact>
+    Public Sub CsvImportAddsEachLineAndStopsAtALineOfAnotherFieldCount()
+        Dim csv = IO.Path.Combine(Folder, "servers.csv")
+        IO.File.WriteAllLines(csv, {"A,s1,one.example,ftp://h,u,p,/r,/l,k", "B,s2,two.example,ftp://h,u,p,/r,/l", "C,s3,,,,,,,"})
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       window.readcvs(csv)
+                   End Sub)
+        Assert.Equal({"CSV file read error: B,s2,two.example,ftp://h,u,p,/r,/l"}, Messages.ToArray())
+        Assert.Equal("A|s1|one.example|ftp://h|u|p|/r|/l|k", String.Join("|", Sql("select [カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list").Single()))
+    End Sub
+
+    <Fact>
+    Public Sub FfftpImportAddsEveryHostOfTheIniUnderFfftp()
+        Dim ini = IO.Path.Combine(Folder, "ffftp.ini")
+        IO.File.WriteAllLines(ini, {"[FFFTP\Options]", "SetNum=2",
+            "[FFFTP\Options\Host0]", "HostName=first", "HostAdrs=ftp.one.example", "UserName=u1", "Password=encoded", "LocalDir=/home/one", "RemoteDir=/www",
+            "[FFFTP\Options\Host1]", "HostName=second", "HostAdrs=ftp.two.example", "UserName=u2", "LocalDir=/home/two", "RemoteDir=/"})
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       For Each path In {ini & ".missing", ini}
+                           Dim chosen = path
+                           Answers("ToolsForm") = Sub(f)
+                                                      Dim tools = DirectCast(f, lftpgui.ToolsForm)
+                                                      tools.IniPathTextBox.Text = chosen
+                                                      tools.ImportButton.PerformClick()
+                                                      If tools.Visible Then tools.Close()
+                                                  End Sub
+                           window.FfftImportMenuItem.PerformClick()
+                       Next
+                       Assert.Equal({"first", "second"}, Names(window))
+                   End Sub)
+        Assert.Equal(2, Messages.Count)
+        Assert.Equal({"FFFTP|first|ftp.one.example|u1||/www|/home/one", "FFFTP|second|ftp.two.example|u2||/|/home/two"},
+                     Sql("select [カテゴリ],[サーバ名],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ] from list order by id").Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    Private Function Names(ByVal window As lftpgui.main) As String()
+        Return GridRows(window).Select(Function(r) CStr(r(2))).ToArray()
+    End Function
+
+    Private Function Enabled() As Boolean()
+        Return Sql("select [有効] from list order by id").Select(Function(r) CBool(r(0))).ToArray()
+    End Function
+
+    Private Sub ClickEnabled(ByVal window As lftpgui.main, ByVal row As Integer)
+        window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(1)
+        Raise(window.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(1, row))
+    End Sub
+
+    Private Sub DoubleClickRow(ByVal window As lftpgui.main, ByVal row As Integer)
+        window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(2)
+        Raise(window.DataGridView1, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Raises a control's event as a user's click does, through its On method.</summary>
+    Private Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
     End Sub
 End Class

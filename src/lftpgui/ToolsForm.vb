@@ -26,6 +26,7 @@ Public Class ToolsForm
             Exit Sub
         End If
         Dim ini As New cini(IniPathTextBox.Text)
+        ' Each read passes a default: Mono cannot marshal a Nothing string to the ini function.
         Dim hostcount As Integer = Val(ini.GetIniString("FFFTP\Options", "SetNum", "0"))
         Dim conn As New OleDbConnection
         conn.ConnectionString = App.AppSettings.Default.ServerConnectionString
@@ -34,11 +35,11 @@ Public Class ToolsForm
             Dim section = "FFFTP\Options\Host" & n
             Dim cmd As OleDbCommand = conn.CreateCommand
             cmd.CommandText = "insert into list ([カテゴリ],[サーバ名],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ]) values('FFFTP',?,?,?,'',?,?)"
-            cmd.Parameters.AddWithValue("name", ini.GetIniString(section, "HostName"))
-            cmd.Parameters.AddWithValue("ftp", ini.GetIniString(section, "HostAdrs"))
-            cmd.Parameters.AddWithValue("user", ini.GetIniString(section, "UserName"))
-            cmd.Parameters.AddWithValue("root", ini.GetIniString(section, "RemoteDir"))
-            cmd.Parameters.AddWithValue("local", ini.GetIniString(section, "LocalDir"))
+            cmd.Parameters.AddWithValue("name", ini.GetIniString(section, "HostName", ""))
+            cmd.Parameters.AddWithValue("ftp", ini.GetIniString(section, "HostAdrs", ""))
+            cmd.Parameters.AddWithValue("user", ini.GetIniString(section, "UserName", ""))
+            cmd.Parameters.AddWithValue("root", ini.GetIniString(section, "RemoteDir", ""))
+            cmd.Parameters.AddWithValue("local", ini.GetIniString(section, "LocalDir", ""))
             cmd.ExecuteReader().Close()
             cmd.Dispose()
         Next

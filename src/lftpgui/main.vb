@@ -103,6 +103,7 @@ Public Class main
         sdr = i.ExecuteReader()
         i.Dispose()
         i2.Close()
+        DataGridView1.CancelEdit()
         'リスト表示
         updatelist()
     End Sub
