@@ -16,6 +16,21 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub RegistrationDialogShowsTheTerminalIdInTwoHalves()
+        Dim shown As String = Nothing
+        OnUiThread(Sub()
+                       Answers("RegistrationForm") = Sub(f)
+                                                         Dim dialog = DirectCast(f, lftpgui.RegistrationForm)
+                                                         shown = dialog.FirstSerialLabel.Text & dialog.SecondSerialLabel.Text
+                                                         f.Close()
+                                                     End Sub
+                       My.MyProject.Forms.main.Show()
+                   End Sub)
+        Assert.Equal(CStr(New lftpgui.MacLicense().terminalid()), shown)
+        Assert.Equal(8, shown.Length)
+    End Sub
+
+    <Fact>
     Public Sub CategoryFilterShowsOnlyThatCategoryAndAllShowsEvery()
         Sql("insert into list ([カテゴリ],[サーバ名]) values ('A','a1'), ('B','b1'), ('A','a2')")
         OnUiThread(Sub()
