@@ -1,11 +1,16 @@
 #!/usr/bin/env bash
 # Builds the program and starts it the way it expects: from its output folder, which is its working
-# folder (server.mdb, cmd, replace, counter), with MONO_IOMAP=all for its backslash paths.
+# folder (server.mdb, cmd, replace, counter), with MONO_IOMAP=all for its backslash paths, and the
+# stand-in hosts it talks to.
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 dotnet build "$here/src/App.vbproj" -nologo -v q
 cd "$here/src/bin/Debug/net48"
 [ -f server.mdb ] || sqlite3 server.mdb < server.sql
-mkdir -p cmd replace counter
+mkdir -p cmd replace counter sites
+# The FTP host of the upload job: a row's ftp is ftp://localhost:2121, user lftpgui, password
+# lftpgui, and its サーバルート /<site host>; the files land in sites/<site host>.
+/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u lftpgui -P lftpgui -d sites -w > ftp.log 2>&1 &
+trap 'kill $(jobs -p) 2> /dev/null' EXIT
 export MONO_IOMAP=all
-exec mono App.exe
+mono App.exe

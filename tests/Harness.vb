@@ -123,3 +123,25 @@ Module Harness
         Return window.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) New Object() {r.Cells(0).Value, r.Cells(1).Value, r.Cells(2).Value}).ToList()
     End Function
 End Module
+
+''' <summary>A host that the program talks to, started for one test and stopped after it.</summary>
+Public Class Host
+    Implements IDisposable
+    Private ReadOnly server As Process
+
+    Public Sub New(ByVal commandLine As String)
+        server = Process.Start(New ProcessStartInfo("/bin/sh", "-c 'exec " & commandLine & " > host.log 2>&1'") With {.UseShellExecute = False, .WorkingDirectory = Folder})
+        Threading.Thread.Sleep(1500)
+    End Sub
+
+    ''' <summary>The FTP host on 127.0.0.1:2122, user u, password p, writing into sites.</summary>
+    Public Shared Function Ftp() As Host
+        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "sites"))
+        Return New Host("/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2122 -u u -P p -d sites -w")
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Kill()
+        server.WaitForExit()
+    End Sub
+End Class

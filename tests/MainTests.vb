@@ -148,6 +148,38 @@ Public Class MainTests
                      Sql("select [カテゴリ],[サーバ名],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ] from list order by id").Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub UploadMirrorsTheFirstEnabledRowToItsFtpHostInTrialMode()
+        Dim sites = IO.Path.Combine(Folder, "sites")
+        If IO.Directory.Exists(sites) Then IO.Directory.Delete(sites, True)
+        For Each site In {"one", "two"}
+            Dim local = IO.Path.Combine(Folder, "local", site)
+            IO.Directory.CreateDirectory(IO.Path.Combine(local, "img"))
+            IO.File.WriteAllText(IO.Path.Combine(local, "index.html"), "<html>" & site & "</html>")
+            IO.File.WriteAllText(IO.Path.Combine(local, "img", "a.txt"), site)
+            Sql("insert into list ([有効],[カテゴリ],[サーバ名],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ]) values (true,'A','" & site & "','ftp://localhost:2122','u','p','/" & site & ".example','" & local & "')")
+        Next
+        Dim message As String = Nothing
+        Using Host.Ftp()
+            OnUiThread(Sub()
+                           Dim window = StartMain()
+                           window.SendDataBtn.PerformClick()
+                           Dim deadline = Date.Now.AddSeconds(60)
+                           While window.MessageLabel.Text <> "Completed" AndAlso Date.Now < deadline
+                               Application.DoEvents()
+                               Threading.Thread.Sleep(50)
+                           End While
+                           message = window.MessageLabel.Text
+                       End Sub)
+        End Using
+        Assert.Equal("Completed", message)
+        Assert.Equal("<html>one</html>", IO.File.ReadAllText(IO.Path.Combine(sites, "one.example", "index.html")))
+        Assert.Equal("one", IO.File.ReadAllText(IO.Path.Combine(sites, "one.example", "img", "a.txt")))
+        Assert.False(IO.Directory.Exists(IO.Path.Combine(sites, "two.example")))
+        Dim script = IO.File.ReadAllLines(IO.Path.Combine(Folder, "cmd", "1.txt"), Text.Encoding.GetEncoding(932))
+        Assert.Equal({"open -u ""u,p"" ""ftp://localhost:2122""", "mirror --reverse  """ & IO.Path.Combine(Folder, "local", "one") & """ ""/one.example""", "chmod  -R 755 ""/one.example""", "quit"}, script)
+    End Sub
+
     Private Function Names(ByVal window As lftpgui.main) As String()
         Return GridRows(window).Select(Function(r) CStr(r(2))).ToArray()
     End Function

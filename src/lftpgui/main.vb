@@ -347,7 +347,7 @@ Public Class main
 
         ' The pool thread waits for lftp to exit, so Timer1_Tick counts it as busy for the whole
         ' transfer.
-        execproc(".\lftp\lftp.exe", " -f " & dd)
+        execproc(".\lftp\lftp.exe", " -f """ & dd & """")
 
         Me.Invoke(New sampleCallDelegate(AddressOf setterm), ss.id.ToString())
 
