@@ -12,5 +12,5 @@ mkdir -p cmd replace counter sites
 # lftpgui, and its サーバルート /<site host>; the files land in sites/<site host>.
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u lftpgui -P lftpgui -d sites -w > ftp.log 2>&1 &
 trap 'kill $(jobs -p) 2> /dev/null' EXIT
-export MONO_IOMAP=all
+export MONO_IOMAP=all PATH="$here/stubs:$PATH"
 mono App.exe

@@ -180,6 +180,42 @@ Public Class MainTests
         Assert.Equal({"open -u ""u,p"" ""ftp://localhost:2122""", "mirror --reverse  """ & IO.Path.Combine(Folder, "local", "one") & """ ""/one.example""", "chmod  -R 755 ""/one.example""", "quit"}, script)
     End Sub
 
+    <Fact>
+    Public Sub ReplaceListShowsTheTextFilesOfReplaceAndItsSubfolders()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "replace", "sub"))
+        For Each name In {"a.txt", "b.js", IO.Path.Combine("sub", "c.txt")}
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "replace", name), "")
+        Next
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       Assert.Equal({"a.txt", "c.txt"}, window.ReplaceListBox.Items.Cast(Of String)().Select(Function(f) IO.Path.GetFileName(f)).ToArray())
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NewReplaceRuleOpensItsFileInNotepadAndAnEmptyNameNothing()
+        Dim log = IO.Path.Combine(Folder, "notepad.log")
+        IO.File.Delete(log)
+        Dim tools = IO.Path.Combine(Folder, "tools")
+        IO.Directory.CreateDirectory(tools)
+        IO.File.WriteAllText(IO.Path.Combine(tools, "notepad"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" >> " & log & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(tools, "notepad")).WaitForExit()
+        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", tools & ":" & path)
+        Try
+            OnUiThread(Sub()
+                           Dim window = StartMain()
+                           window.NewReplaceButton.PerformClick()
+                           window.ReplaceNameTextBox.Text = "rule1"
+                           window.NewReplaceButton.PerformClick()
+                           Threading.Thread.Sleep(1000)
+                       End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
+        Assert.Equal({Folder.TrimEnd("/"c) & "\replace\rule1.txt"}, IO.File.ReadAllLines(log))
+    End Sub
+
     Private Function Names(ByVal window As lftpgui.main) As String()
         Return GridRows(window).Select(Function(r) CStr(r(2))).ToArray()
     End Function
