@@ -18,29 +18,45 @@ Module Harness
         End Get
     End Property
 
-    ''' <summary>Runs body on a UI thread of its own, so My.Forms gives it new forms.</summary>
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private ui As Thread
+
+    ''' <summary>
+    ''' Runs body on the one UI thread of the run, as the program has one (Mono's WinForms
+    ''' synchronization context posts to the first). The forms are disposed after it, so that
+    ''' My.Forms gives the next body new ones.
+    ''' </summary>
     Public Sub OnUiThread(ByVal body As Action)
+        If ui Is Nothing Then
+            ui = New Thread(Sub()
+                                For Each item In work.GetConsumingEnumerable()
+                                    item()
+                                Next
+                            End Sub) With {.IsBackground = True}
+            ui.SetApartmentState(ApartmentState.STA)
+            ui.Start()
+        End If
         Dim failure As Exception = Nothing
-        Dim ui As New Thread(Sub()
-                                 Dim answerer As New System.Windows.Forms.Timer With {.Interval = 50}
-                                 AddHandler answerer.Tick, Sub() AnswerDialogs()
-                                 answerer.Start()
-                                 Try
-                                     body()
-                                 Catch ex As Exception
-                                     failure = ex
-                                 Finally
-                                     answerer.Dispose()
-                                     ' Hidden dialogs are not in OpenForms; left to the finalizer, they fail off their thread.
-                                     Dim held = My.MyProject.Forms.GetType().GetFields().Where(Function(fi) GetType(Form).IsAssignableFrom(fi.FieldType)).Select(Function(fi) DirectCast(fi.GetValue(My.MyProject.Forms), Form))
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Concat(held).Where(Function(o) o IsNot Nothing).ToList()
-                                         f.Dispose()
-                                     Next
-                                 End Try
-                             End Sub)
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        If Not ui.Join(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("the UI thread did not finish")
+        Dim done As New ManualResetEventSlim
+        work.Add(Sub()
+                     Dim answerer As New System.Windows.Forms.Timer With {.Interval = 50}
+                     AddHandler answerer.Tick, Sub() AnswerDialogs()
+                     answerer.Start()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         answerer.Dispose()
+                         ' Hidden dialogs are not in OpenForms; left to the finalizer, they fail off their thread.
+                         Dim held = My.MyProject.Forms.GetType().GetFields().Where(Function(fi) GetType(Form).IsAssignableFrom(fi.FieldType)).Select(Function(fi) DirectCast(fi.GetValue(My.MyProject.Forms), Form))
+                         For Each f As Form In Application.OpenForms.Cast(Of Form)().Concat(held).Where(Function(o) o IsNot Nothing).ToList()
+                             f.Dispose()
+                         Next
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("the UI thread did not finish")
         If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
     End Sub
 
@@ -138,6 +154,16 @@ Public Class Host
     Public Shared Function Ftp() As Host
         IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "sites"))
         Return New Host("/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2122 -u u -P p -d sites -w")
+    End Function
+
+    ''' <summary>
+    ''' The internet stand-in on 127.0.0.1:8081, serving sites; the program reaches it through
+    ''' http_proxy, which Mono reads at the first web request.
+    ''' </summary>
+    Public Shared Function Internet() As Host
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:8081/")
+        IO.File.Delete(IO.Path.Combine(Folder, "access.log"))
+        Return New Host("mono Internet.exe sites 8081")
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

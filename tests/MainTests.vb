@@ -216,6 +216,83 @@ Public Class MainTests
         Assert.Equal({Folder.TrimEnd("/"c) & "\replace\rule1.txt"}, IO.File.ReadAllLines(log))
     End Sub
 
+    ''' <summary>Makes sites\host\index.html with text, for the internet stand-in to serve.</summary>
+    Private Sub SitePage(ByVal host As String, ByVal text As String)
+        Dim folder = IO.Path.Combine(IO.Path.Combine(Harness.Folder, "sites"), host)
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "index.html"), "<html><body>" & text & "</body></html>")
+    End Sub
+
+    Private Sub FreshSites()
+        Dim sites = IO.Path.Combine(Folder, "sites")
+        If IO.Directory.Exists(sites) Then IO.Directory.Delete(sites, True)
+        SitePage("one.example", "blue fish")
+        SitePage("two.example", "blue fish, blue fish")
+    End Sub
+
+    <Fact>
+    Public Sub AccessCountsComeFromTheSitesCounterAndOtherRepliesKeepTheValues()
+        FreshSites()
+        Dim lastMonth = Date.Now.AddMonths(-1).ToString("yyyy-MM-dd 12:00:00")
+        Sql("insert into list ([有効],[カテゴリ],[サーバ名],[http],[累計],[前月],[当月]) values (true,'A','one','one.example',7,7,7), (true,'A','two','two.example',7,7,7)")
+        Using Host.Internet()
+            IO.File.WriteAllText(IO.Path.Combine(Folder, "access.log"), lastMonth & vbTab & "one.example" & vbTab & "/" & vbLf & "2001-01-01 12:00:00" & vbTab & "one.example" & vbTab & "/" & vbLf)
+            Call New Net.WebClient().DownloadString("http://one.example/")
+            For Each counter In {"", "<?php echo 'counts'; ?>"}
+                If counter <> "" Then IO.File.WriteAllText(IO.Path.Combine(Folder, "sites", "one.example", "counter.php"), counter)
+                OnUiThread(Sub()
+                               Dim window = StartMain()
+                               window.AccessCountButton.PerformClick()
+                               Dim deadline = Date.Now.AddSeconds(30)
+                               While window.Timer1.Enabled AndAlso Date.Now < deadline
+                                   Application.DoEvents()
+                                   Threading.Thread.Sleep(50)
+                               End While
+                               window.updatelist()
+                               Assert.Equal({3L, 1L, 1L}, Enumerable.Range(6, 3).Select(Function(c) CLng(window.DataGridView1.Rows(0).Cells(c).Value)).ToArray())
+                           End Sub)
+            Next
+        End Using
+        Assert.Equal({7L, 7L, 7L}, Sql("select [累計],[前月],[当月] from list where id=2").Single().Select(Function(v) CLng(v)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RanksAreThePlacesOfTheSiteInEachEngineAndMinusOneWithoutAHit()
+        FreshSites()
+        Sql("insert into list ([有効],[カテゴリ],[サーバ名],[http],[キーワード]) values (true,'A','one','one.example','blue fish'), (true,'A','two','two.example','blue fish')")
+        Using Host.Internet()
+            For Each keyword In {"blue fish", "red fish"}
+                Sql("update list set [キーワード]='" & keyword & "' where id=1")
+                OnUiThread(Sub()
+                               Dim window = StartMain()
+                               window.RankUpdateButton.PerformClick()
+                               Assert.Equal("Completed", window.MessageLabel2.Text)
+                           End Sub)
+                Dim expected = If(keyword = "blue fish", 2L, -1L)
+                Assert.Equal({expected, expected, expected}, Sql("select [google],[msn],[yahoo] from list where id=1").Single().Select(Function(v) CLng(v)).ToArray())
+            Next
+        End Using
+        Assert.Equal(DBNull.Value, Sql("select [google] from list where id=2").Single()(0))
+    End Sub
+
+    <Fact>
+    Public Sub SubmissionButtonsShowTheEnginesPageAndBackHidesIt()
+        Using Host.Internet()
+            OnUiThread(Sub()
+                           Dim window = StartMain()
+                           For Each button In {window.GoogleButton, window.MsnButton, window.YahooButton}
+                               button.PerformClick()
+                               Dim submit = My.MyProject.Forms.SubmitForm
+                               Application.DoEvents()
+                               Assert.True(submit.Visible)
+                               Assert.Contains({"http://www.google.co.jp/addurl/", "http://www.bing.com/docs/submit.aspx", "http://submit.search.yahoo.co.jp/add/request"}(Array.IndexOf({window.GoogleButton, window.MsnButton, window.YahooButton}, button)), CStr(submit.SubmitBrowser.Document.Body.InnerHtml))
+                               submit.BackButton.PerformClick()
+                               Assert.False(submit.Visible)
+                           Next
+                       End Sub)
+        End Using
+    End Sub
+
     Private Function Names(ByVal window As lftpgui.main) As String()
         Return GridRows(window).Select(Function(r) CStr(r(2))).ToArray()
     End Function
