@@ -103,6 +103,7 @@ Public Class main
         sdr = i.ExecuteReader()
         i.Dispose()
         i2.Close()
+        ' The grid's own toggle of the clicked cell is dropped: the list is read again below.
         DataGridView1.CancelEdit()
         'リスト表示
         updatelist()
