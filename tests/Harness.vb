@@ -10,7 +10,7 @@ Module Harness
     Public Answers As New Dictionary(Of String, Action(Of Form))
     ''' <summary>The texts of the message boxes shown so far.</summary>
     Public Messages As New List(Of String)
-    Private answered As New HashSet(Of Form)
+    Private recordedBoxes As New HashSet(Of Form)
 
     Public ReadOnly Property Folder() As String
         Get
@@ -60,6 +60,15 @@ Module Harness
         If failure IsNot Nothing Then Throw New Exception("on the UI thread", failure)
     End Sub
 
+    ''' <summary>Lets the UI thread run, as a user waits, until done or a minute has passed.</summary>
+    Public Sub WaitUntil(ByVal done As Func(Of Boolean))
+        Dim deadline = Date.Now.AddMinutes(1)
+        While Not done() AndAlso Date.Now < deadline
+            Application.DoEvents()
+            Thread.Sleep(50)
+        End While
+    End Sub
+
     Private Sub AnswerDialogs()
         ' One dialog a tick. An answer is posted, not run here: Mono's timer does not tick again
         ' while its Tick runs, and an answer may open another dialog that needs the next ticks.
@@ -67,7 +76,7 @@ Module Harness
             Dim kind As String = f.GetType().Name
             If kind = "MessageBoxForm" Then
                 ' A box closed before it is fully shown stays open: it is closed again each tick.
-                If answered.Add(f) Then Messages.Add(MessageText(f))
+                If recordedBoxes.Add(f) Then Messages.Add(MessageText(f))
                 f.Close()
                 Exit Sub
             ElseIf Answers.ContainsKey(kind) Then

@@ -164,11 +164,7 @@ Public Class MainTests
             OnUiThread(Sub()
                            Dim window = StartMain()
                            window.SendDataBtn.PerformClick()
-                           Dim deadline = Date.Now.AddSeconds(60)
-                           While window.MessageLabel.Text <> "Completed" AndAlso Date.Now < deadline
-                               Application.DoEvents()
-                               Threading.Thread.Sleep(50)
-                           End While
+                           WaitUntil(Function() window.MessageLabel.Text = "Completed")
                            message = window.MessageLabel.Text
                        End Sub)
         End Using
@@ -243,11 +239,7 @@ Public Class MainTests
                 OnUiThread(Sub()
                                Dim window = StartMain()
                                window.AccessCountButton.PerformClick()
-                               Dim deadline = Date.Now.AddSeconds(30)
-                               While window.Timer1.Enabled AndAlso Date.Now < deadline
-                                   Application.DoEvents()
-                                   Threading.Thread.Sleep(50)
-                               End While
+                               WaitUntil(Function() Not window.Timer1.Enabled)
                                window.updatelist()
                                Assert.Equal({3L, 1L, 1L}, Enumerable.Range(6, 3).Select(Function(c) CLng(window.DataGridView1.Rows(0).Cells(c).Value)).ToArray())
                            End Sub)
