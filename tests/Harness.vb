@@ -94,12 +94,12 @@ Module Harness
 
     ''' <summary>
     ''' A fresh working folder: the program's own, with an empty server.mdb made from the schema
-    ''' that ships, and empty cmd and replace folders.
+    ''' that ships, and empty cmd, replace and sites folders.
     ''' </summary>
     Public Sub FreshFolder()
         Environment.CurrentDirectory = Folder
         IO.File.Delete("server.mdb")
-        For Each name In {"cmd", "replace"}
+        For Each name In {"cmd", "replace", "sites"}
             If IO.Directory.Exists(name) Then IO.Directory.Delete(name, True)
             IO.Directory.CreateDirectory(name)
         Next
@@ -161,7 +161,6 @@ Public Class Host
 
     ''' <summary>The FTP host on 127.0.0.1:2122, user u, password p, writing into sites.</summary>
     Public Shared Function Ftp() As Host
-        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "sites"))
         Return New Host("/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2122 -u u -P p -d sites -w")
     End Function
 

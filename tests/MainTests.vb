@@ -151,7 +151,6 @@ Public Class MainTests
     <Fact>
     Public Sub UploadMirrorsTheFirstEnabledRowToItsFtpHostInTrialMode()
         Dim sites = IO.Path.Combine(Folder, "sites")
-        If IO.Directory.Exists(sites) Then IO.Directory.Delete(sites, True)
         For Each site In {"one", "two"}
             Dim local = IO.Path.Combine(Folder, "local", site)
             IO.Directory.CreateDirectory(IO.Path.Combine(local, "img"))
@@ -214,14 +213,12 @@ Public Class MainTests
 
     ''' <summary>Makes sites\host\index.html with text, for the internet stand-in to serve.</summary>
     Private Sub SitePage(ByVal host As String, ByVal text As String)
-        Dim folder = IO.Path.Combine(IO.Path.Combine(Harness.Folder, "sites"), host)
+        Dim folder = IO.Path.Combine(Harness.Folder, "sites", host)
         IO.Directory.CreateDirectory(folder)
         IO.File.WriteAllText(IO.Path.Combine(folder, "index.html"), "<html><body>" & text & "</body></html>")
     End Sub
 
     Private Sub FreshSites()
-        Dim sites = IO.Path.Combine(Folder, "sites")
-        If IO.Directory.Exists(sites) Then IO.Directory.Delete(sites, True)
         SitePage("one.example", "blue fish")
         SitePage("two.example", "blue fish, blue fish")
     End Sub
@@ -272,12 +269,13 @@ Public Class MainTests
         Using Host.Internet()
             OnUiThread(Sub()
                            Dim window = StartMain()
-                           For Each button In {window.GoogleButton, window.MsnButton, window.YahooButton}
-                               button.PerformClick()
+                           Dim pages As New Dictionary(Of Button, String) From {{window.GoogleButton, "http://www.google.co.jp/addurl/"}, {window.MsnButton, "http://www.bing.com/docs/submit.aspx"}, {window.YahooButton, "http://submit.search.yahoo.co.jp/add/request"}}
+                           For Each page In pages
+                               page.Key.PerformClick()
                                Dim submit = My.MyProject.Forms.SubmitForm
                                Application.DoEvents()
                                Assert.True(submit.Visible)
-                               Assert.Contains({"http://www.google.co.jp/addurl/", "http://www.bing.com/docs/submit.aspx", "http://submit.search.yahoo.co.jp/add/request"}(Array.IndexOf({window.GoogleButton, window.MsnButton, window.YahooButton}, button)), CStr(submit.SubmitBrowser.Document.Body.InnerHtml))
+                               Assert.Contains(page.Value, CStr(submit.SubmitBrowser.Document.Body.InnerHtml))
                                submit.BackButton.PerformClick()
                                Assert.False(submit.Visible)
                            Next

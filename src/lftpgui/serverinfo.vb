@@ -16,8 +16,9 @@ Public Class ServerEditForm
     ''' </summary>
     Public Sub setserverinfo(ByVal W)
         serverid = W(0)
+        Dim boxes = FieldBoxes()
         For n As Integer = 1 To 9
-            FieldBoxes(n - 1).Text = "" & W(n)
+            boxes(n - 1).Text = "" & W(n)
         Next
     End Sub
 
@@ -28,8 +29,9 @@ Public Class ServerEditForm
     Private Sub SaveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         Dim W(9)
         W(0) = serverid
+        Dim boxes = FieldBoxes()
         For n As Integer = 1 To 9
-            W(n) = FieldBoxes(n - 1).Text
+            W(n) = boxes(n - 1).Text
         Next
         My.Forms.main.updateserverinfo(W)
         My.Forms.main.updatelist()

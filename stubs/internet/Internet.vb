@@ -64,13 +64,15 @@ Module Internet
         Dim site = Path.Combine(sites, url.Host.ToLowerInvariant())
         Dim file = Path.Combine(site, Uri.UnescapeDataString(url.AbsolutePath).TrimStart("/"c))
         If url.AbsolutePath.EndsWith("/") Then file = Path.Combine(file, "index.html")
-        If Directory.Exists(site) AndAlso IO.File.Exists(file) Then
-            SyncLock logLock
-                IO.File.AppendAllText(LogFile, Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & url.Host.ToLowerInvariant() & vbTab & url.AbsolutePath & vbLf)
-            End SyncLock
-            Return IO.File.ReadAllText(file)
+        If Directory.Exists(site) Then
+            If IO.File.Exists(file) Then
+                SyncLock logLock
+                    IO.File.AppendAllText(LogFile, Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & url.Host.ToLowerInvariant() & vbTab & url.AbsolutePath & vbLf)
+                End SyncLock
+                Return IO.File.ReadAllText(file)
+            End If
+            If url.AbsolutePath = "/counter.php" AndAlso query("job") = "all" Then Return Counts(url.Host.ToLowerInvariant())
         End If
-        If Directory.Exists(site) AndAlso url.AbsolutePath = "/counter.php" AndAlso query("job") = "all" Then Return Counts(url.Host.ToLowerInvariant())
         status = "404 Not Found"
         Return "<html><body>Not Found: " & WebUtility.HtmlEncode(url.ToString()) & "</body></html>"
     End Function
