@@ -293,11 +293,15 @@ Public Class MainTests
 
     Private Sub ClickEnabled(ByVal window As lftpgui.main, ByVal row As Integer)
         window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(1)
+        ' A real click opens the check box cell's edit.
+        window.DataGridView1.BeginEdit(True)
         Raise(window.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(1, row))
     End Sub
 
     Private Sub DoubleClickRow(ByVal window As lftpgui.main, ByVal row As Integer)
         window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(2)
+        ' A real double-click's second click opens the cell's edit.
+        window.DataGridView1.BeginEdit(True)
         Raise(window.DataGridView1, "OnDoubleClick", EventArgs.Empty)
     End Sub
 

@@ -103,8 +103,6 @@ Public Class main
         sdr = i.ExecuteReader()
         i.Dispose()
         i2.Close()
-        ' The grid's own toggle of the clicked cell is dropped: the list is read again below.
-        DataGridView1.CancelEdit()
         'リスト表示
         updatelist()
     End Sub
@@ -122,6 +120,9 @@ Public Class main
         ' Builds the insert, update and delete commands that sqla.Update(dst) needs from this
         ' SELECT, which includes the id key.
         Dim ccb20 As New OleDbCommandBuilder(sqla)
+        ' An open cell edit (the clicked cell's own toggle, or a double-click's second click) is
+        ' dropped first: the grid, refilled while one is open, comes back empty.
+        DataGridView1.CancelEdit()
         ' Fill adds to the rows already in the table, so the table is emptied first.
         dst.Clear()
         sqla.Fill(dst)
