@@ -43,12 +43,13 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub ClickOnEnabledFlipsItInTheDatabase()
+    Public Sub ClickOnEnabledFlipsItInTheDatabaseAndOnANameNothing()
         Sql("insert into list ([カテゴリ],[サーバ名],[有効]) values ('A','a1',false), ('A','a2',true)")
         OnUiThread(Sub()
                        Dim window = StartMain()
-                       ClickEnabled(window, 0)
-                       ClickEnabled(window, 1)
+                       ClickCell(window, 0, 1)
+                       ClickCell(window, 1, 1)
+                       ClickCell(window, 0, 2)
                        Assert.Equal({True, False}, GridRows(window).Select(Function(r) CBool(r(1))).ToArray())
                    End Sub)
         Assert.Equal({True, False}, Enabled())
@@ -94,6 +95,8 @@ Public Class MainTests
         Sql("insert into list ([カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード]) values ('" & String.Join("','", fields) & "'), ('B','s2','','','','','','','')")
         OnUiThread(Sub()
                        Dim window = StartMain()
+                       window.DataGridView1.CurrentCell = window.DataGridView1.Rows(0).Cells(0)
+                       Assert.False(window.DataGridView1.BeginEdit(True), "the id cell takes no typing")
                        DoubleClickRow(window, 0)
                        Dim editor = My.MyProject.Forms.ServerEditForm
                        Dim boxes = {editor.CategoryTextBox, editor.ServerNameTextBox, editor.HttpTextBox, editor.FtpTextBox, editor.UserIdTextBox, editor.PasswordTextBox, editor.ServerRootTextBox, editor.LocalDirTextBox, editor.KeywordTextBox}
@@ -231,8 +234,13 @@ Public Class MainTests
         Using Host.Internet()
             IO.File.WriteAllText(IO.Path.Combine(Folder, "access.log"), lastMonth & vbTab & "one.example" & vbTab & "/" & vbLf & "2001-01-01 12:00:00" & vbTab & "one.example" & vbTab & "/" & vbLf)
             Call New Net.WebClient().DownloadString("http://one.example/")
-            For Each counter In {"", "<?php echo 'counts'; ?>"}
-                If counter <> "" Then IO.File.WriteAllText(IO.Path.Combine(Folder, "sites", "one.example", "counter.php"), counter)
+            ' "" counts from the log, a counter file answers its own text, Nothing takes the site away (404).
+            For Each counter In {"", "<?php echo 'counts'; ?>", Nothing}
+                If counter Is Nothing Then
+                    IO.Directory.Delete(IO.Path.Combine(Folder, "sites", "one.example"), True)
+                ElseIf counter <> "" Then
+                    IO.File.WriteAllText(IO.Path.Combine(Folder, "sites", "one.example", "counter.php"), counter)
+                End If
                 OnUiThread(Sub()
                                Dim window = StartMain()
                                window.AccessCountButton.PerformClick()
@@ -283,6 +291,17 @@ Public Class MainTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FolderAndPdfHelpShowWhyNothingOpensAndTheWindowStays()
+        OnUiThread(Sub()
+                       Dim window = StartMain()
+                       window.ExplorerMenuItem.PerformClick()
+                       window.PdfHelpMenuItem.PerformClick()
+                       Assert.True(window.Visible)
+                   End Sub)
+        Assert.Equal(2, Messages.Count)
+    End Sub
+
     Private Function Names(ByVal window As lftpgui.main) As String()
         Return GridRows(window).Select(Function(r) CStr(r(2))).ToArray()
     End Function
@@ -291,11 +310,11 @@ Public Class MainTests
         Return Sql("select [有効] from list order by id").Select(Function(r) CBool(r(0))).ToArray()
     End Function
 
-    Private Sub ClickEnabled(ByVal window As lftpgui.main, ByVal row As Integer)
-        window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(1)
-        ' A real click opens the check box cell's edit.
+    Private Sub ClickCell(ByVal window As lftpgui.main, ByVal row As Integer, ByVal column As Integer)
+        window.DataGridView1.CurrentCell = window.DataGridView1.Rows(row).Cells(column)
+        ' A real click opens the cell's edit.
         window.DataGridView1.BeginEdit(True)
-        Raise(window.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(1, row))
+        Raise(window.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(column, row))
     End Sub
 
     Private Sub DoubleClickRow(ByVal window As lftpgui.main, ByVal row As Integer)

@@ -30,10 +30,14 @@ Public Class HttpCommandClient
                 System.Text.Encoding.GetEncoding("UTF-8")
             Dim resStream As System.IO.Stream = webres.GetResponseStream()
             Dim sr As New System.IO.StreamReader(resStream, enc)
-            Dim html As String = sr.ReadToEnd()
-            Html_file = html
-
-            sr.Close()
+            ' Reader and response are closed even when reading the body fails.
+            Try
+                Dim html As String = sr.ReadToEnd()
+                Html_file = html
+            Finally
+                sr.Close()
+                webres.Close()
+            End Try
         End Get
     End Property
     Function ExecCmd(ByVal cmd As String)

@@ -82,6 +82,8 @@ Public Class main
         Dim cell As DataGridViewCell
         Dim selectbox
         Dim selectid
+        ' Only a click in the 有効 column toggles; a click on another cell's text does nothing.
+        If e.ColumnIndex <> 1 Then Exit Sub
         selectid = 0
         selectbox = 0
         For Each cell In Me.DataGridView1.SelectedCells
@@ -139,7 +141,8 @@ Public Class main
         DataGridView1.Columns.Item(0).ReadOnly = True
         DataGridView1.ReadOnly = False
         DataGridView1.AllowUserToAddRows = False
-        For n As Integer = 0 To DataGridView1.ColumnCount - 1
+        ' The id column stays read-only: the edit, the toggle and the jobs address rows by it.
+        For n As Integer = 1 To DataGridView1.ColumnCount - 1
             DataGridView1.Columns.Item(n).ReadOnly = False
         Next
         DataGridView1.Columns.Item(1).ReadOnly = False
@@ -458,8 +461,8 @@ Public Class main
                     wdmpos = html.IndexOf("/wdm=", rpos)
                     ' Mid is 1-based while rpos is 0-based, so the digits start at rpos+4. For
                     ' "/r=12/wdm=" at rpos 0, wdmpos is 5 and "12" is read. If "/wdm=" is absent
-                    ' the length goes negative and Mid throws.
-                    rank = CInt(Math.Round(Val(Mid(html, rpos + 4, wdmpos - rpos - 3))))
+                    ' the rank stays -1.
+                    If wdmpos > 0 Then rank = CInt(Math.Round(Val(Mid(html, rpos + 4, wdmpos - rpos - 3))))
                 End If
             End If
         End If
@@ -730,7 +733,12 @@ Public Class main
         Dim counts, result
         Dim client As Object = New HttpCommandClient(info(1))
         Dim sdr As OleDbDataReader
-        result = client.GetOne("/counter.php?job=all")
+        Try
+            result = client.GetOne("/counter.php?job=all")
+        Catch ex As System.Net.WebException
+            ' An unreachable site or a missing counter keeps the stored counts, as another reply does.
+            result = ""
+        End Try
         counts = result.split(",")
         ' Only a reply of exactly three comma fields is stored. For example, "120,30,5" gives 累計
         ' 120, 前月 30 and 当月 5. Val turns non-numeric fields into 0.
@@ -1000,6 +1008,9 @@ Public Class main
             End If
         Catch ex As InvalidOperationException
             MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK)
+        Catch ex As System.ComponentModel.Win32Exception
+            ' No viewer could be started for the file.
+            MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK)
 
         End Try
 
@@ -1074,6 +1085,8 @@ Public Class main
             If Not UBound(dd) = 8 Then
                 MsgBox("CSV file read error: " + strReadLine)
                 ' Lines before the bad one have already been inserted.
+                srCliant.Close()
+                conn2.Close()
                 Exit Sub
             End If
             sqlcmd = conn2.CreateCommand
@@ -1098,7 +1111,11 @@ Public Class main
 
     Private Sub ExplorerMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExplorerMenuItem.Click
         ' Starting a folder path opens it in Explorer.
-        Process.Start(Application.StartupPath)
+        Try
+            Process.Start(Application.StartupPath)
+        Catch ex As System.ComponentModel.Win32Exception
+            MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK)
+        End Try
 
     End Sub
 End Class
