@@ -17,17 +17,17 @@ Public Class cini
     'API関数
     Private Declare Auto Function GetPrivateProfileString Lib "kernel32.dll" Alias _
     "GetPrivateProfileString" (ByVal _
-    p0 As String, ByVal p1 As String, ByVal p2 As String, _
-        <MarshalAs(UnmanagedType.LPTStr)> ByVal p3 As StringBuilder, _
-        ByVal p4 As UInteger, _
-        <MarshalAs(UnmanagedType.LPTStr)> ByVal p5 As String) As UInteger
+    lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
+        <MarshalAs(UnmanagedType.LPTStr)> ByVal lpReturnedString As StringBuilder, _
+        ByVal nSize As UInteger, _
+        <MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As UInteger
 
     ''' <summary>
     ''' A Nothing entry deletes the whole section and a Nothing value deletes only that entry; the
     ''' file is created if it does not exist.
     ''' </summary>
     <DllImport("kernel32.dll", EntryPoint:="WritePrivateProfileString")> _
-    Private Shared Function WritePrivateProfileString(ByVal p0 As String, ByVal p1 As String, ByVal p2 As String, ByVal p3 As String) As Boolean
+    Private Shared Function WritePrivateProfileString(ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Boolean
     End Function
 
     '■メソッド
