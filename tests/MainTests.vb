@@ -120,7 +120,7 @@ Public Class MainTests
         IO.File.WriteAllLines(csv, {"A,s1,one.example,ftp://h,u,p,/r,/l,k", "B,s2,two.example,ftp://h,u,p,/r,/l", "C,s3,,,,,,,"})
         OnUiThread(Sub()
                        Dim window = StartMain()
-                       window.readcvs(csv)
+                       window.readcsv(csv)
                    End Sub)
         Assert.Equal({"CSV file read error: B,s2,two.example,ftp://h,u,p,/r,/l"}, Messages.ToArray())
         Assert.Equal("A|s1|one.example|ftp://h|u|p|/r|/l|k", String.Join("|", Sql("select [カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list").Single()))
@@ -142,7 +142,7 @@ Public Class MainTests
                                                       tools.ImportButton.PerformClick()
                                                       If tools.Visible Then tools.Close()
                                                   End Sub
-                           window.FfftImportMenuItem.PerformClick()
+                           window.FfftpImportMenuItem.PerformClick()
                        Next
                        Assert.Equal({"first", "second"}, Names(window))
                    End Sub)

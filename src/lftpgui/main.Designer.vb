@@ -57,7 +57,7 @@ Partial Class main
         Me.PropertiesMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolsMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.CsvImportMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.FfftImportMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.FfftpImportMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ExplorerMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.PdfHelpMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -371,7 +371,7 @@ Partial Class main
         '
         'ToolsMenuItem
         '
-        Me.ToolsMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CsvImportMenuItem, Me.FfftImportMenuItem, Me.ExplorerMenuItem})
+        Me.ToolsMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CsvImportMenuItem, Me.FfftpImportMenuItem, Me.ExplorerMenuItem})
         Me.ToolsMenuItem.Name = "編集ToolStripMenuItem"
         Me.ToolsMenuItem.Size = New System.Drawing.Size(46, 20)
         Me.ToolsMenuItem.Text = "ツール"
@@ -382,11 +382,11 @@ Partial Class main
         Me.CsvImportMenuItem.Size = New System.Drawing.Size(171, 22)
         Me.CsvImportMenuItem.Text = "CSVサーバ一括入力"
         '
-        'FfftImportMenuItem
+        'FfftpImportMenuItem
         '
-        Me.FfftImportMenuItem.Name = "FFFTPインポートToolStripMenuItem"
-        Me.FfftImportMenuItem.Size = New System.Drawing.Size(171, 22)
-        Me.FfftImportMenuItem.Text = "FFFTPインポート"
+        Me.FfftpImportMenuItem.Name = "FFFTPインポートToolStripMenuItem"
+        Me.FfftpImportMenuItem.Size = New System.Drawing.Size(171, 22)
+        Me.FfftpImportMenuItem.Text = "FFFTPインポート"
         '
         'ExplorerMenuItem
         '
@@ -574,7 +574,7 @@ Partial Class main
     Friend WithEvents MessageLabel As System.Windows.Forms.Label
     Friend WithEvents MessageLabel2 As System.Windows.Forms.Label
     Friend WithEvents CategoryLabel As System.Windows.Forms.Label
-    Friend WithEvents FfftImportMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FfftpImportMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PdfHelpMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AllRadioButton As System.Windows.Forms.RadioButton
     Friend WithEvents ContentCheckBox As System.Windows.Forms.CheckBox

@@ -23,7 +23,7 @@ Public Class main
     Dim isupdatedatabtnclick As Boolean
     Dim countcompletedup As Integer
     Dim linesenddate As Date
-    Dim dbconect As Boolean
+    Dim pageloaded As Boolean
     Dim selectcategory As Object
     Dim updatetypes As Object
     Dim updatehttp As Object
@@ -76,35 +76,35 @@ Public Class main
     End Sub
 
     Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
-        Dim i2 As New OleDbConnection
+        Dim conn As New OleDbConnection
         Dim sdr As OleDbDataReader
-        Dim i As OleDbCommand
+        Dim cmd As OleDbCommand
         Dim cell As DataGridViewCell
-        Dim selectbox
-        Dim selectid
+        Dim selectrow
+        Dim selectcolumn
         ' Only a click in the 有効 column toggles; a click on another cell's text does nothing.
         If e.ColumnIndex <> 1 Then Exit Sub
-        selectid = 0
-        selectbox = 0
+        selectcolumn = 0
+        selectrow = 0
         For Each cell In Me.DataGridView1.SelectedCells
-            selectid = cell.ColumnIndex
-            selectbox = cell.RowIndex
+            selectcolumn = cell.ColumnIndex
+            selectrow = cell.RowIndex
             Exit For
         Next
-        Dim j
-        j = Me.DataGridView1.Rows(selectbox).Cells(selectid + 1).Value
-        Dim y
-        y = True
-        ' y is the inverse of the stored flag. VB renders it as True or False in the SQL text,
-        ' which Jet accepts.
-        If j = True Then y = False
-        i2.ConnectionString = connectionstring
-        i2.Open() '//------ 処理 ------ //
-        i = i2.CreateCommand
-        i.CommandText = "update list set [有効]=" & y & " where id=" & Me.DataGridView1.Rows(selectbox).Cells(0).Value
-        sdr = i.ExecuteReader()
-        i.Dispose()
-        i2.Close()
+        Dim enabled
+        enabled = Me.DataGridView1.Rows(selectrow).Cells(selectcolumn + 1).Value
+        Dim toggled
+        toggled = True
+        ' toggled is the inverse of the stored flag. VB renders it as True or False in the SQL
+        ' text, which Jet accepts.
+        If enabled = True Then toggled = False
+        conn.ConnectionString = connectionstring
+        conn.Open() '//------ 処理 ------ //
+        cmd = conn.CreateCommand
+        cmd.CommandText = "update list set [有効]=" & toggled & " where id=" & Me.DataGridView1.Rows(selectrow).Cells(0).Value
+        sdr = cmd.ExecuteReader()
+        cmd.Dispose()
+        conn.Close()
         'リスト表示
         updatelist()
     End Sub
@@ -121,7 +121,7 @@ Public Class main
         If selectcategory <> "" Then sqla.SelectCommand.Parameters.AddWithValue("category", selectcategory)
         ' Builds the insert, update and delete commands that sqla.Update(dst) needs from this
         ' SELECT, which includes the id key.
-        Dim ccb20 As New OleDbCommandBuilder(sqla)
+        Dim builder As New OleDbCommandBuilder(sqla)
         ' An open cell edit (the clicked cell's own toggle, or a double-click's second click) is
         ' dropped first: the grid, refilled while one is open, comes back empty.
         DataGridView1.CancelEdit()
@@ -223,10 +223,10 @@ Public Class main
         ' 結果を返すためのコレクションを作成します.
         Dim lst As New System.Collections.Specialized.StringCollection()
         ' ファイルを検索します.
-        For Each stFtlePath As String In _
+        For Each stFilePath As String In _
           IO.Directory.GetFiles(stRootPath, stPattern)
             ' ファイルが見つかったので追記します.
-            lst.Add(stFtlePath)
+            lst.Add(stFilePath)
         Next
         ' サブフォルダを検索します.
         For Each stSubDirPath As String In _
@@ -255,7 +255,7 @@ Public Class main
     Private Sub SendDataBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendDataBtn.Click
         Dim inf As ftpinfo
         Dim line, rowcount, info
-        Dim dst As New Threading.WaitCallback(AddressOf getdst)
+        Dim wc As New Threading.WaitCallback(AddressOf uploadserver)
 
         Timer1.Enabled = True
         ' Value 1 makes Timer1_Tick write "Completed" to MessageLabel when the pool drains.
@@ -283,7 +283,7 @@ Public Class main
             inf.local = info(4)
             'ftpスレッド起動キュー登録
             If inf.uri <> "" And inf.userid <> "" Then
-                ThreadPool.QueueUserWorkItem(dst, inf)
+                ThreadPool.QueueUserWorkItem(wc, inf)
             End If
 
         Next
@@ -291,16 +291,16 @@ Public Class main
     End Sub
     Public Function getftpinfo(ByVal id)
 
-        Dim i2 As New OleDbConnection
-        Dim i As OleDbCommand
+        Dim conn As New OleDbConnection
+        Dim cmd As OleDbCommand
         Dim c As Integer
         Dim sdr As OleDbDataReader
         Dim dd(10)
-        i2.ConnectionString = connectionstring
-        i2.Open() '//------ 処理 ------ //
-        i = i2.CreateCommand
-        i.CommandText = "select [ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ] from list where id=" & id & " and [有効]=true"
-        sdr = i.ExecuteReader()
+        conn.ConnectionString = connectionstring
+        conn.Open() '//------ 処理 ------ //
+        cmd = conn.CreateCommand
+        cmd.CommandText = "select [ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ] from list where id=" & id & " and [有効]=true"
+        sdr = cmd.ExecuteReader()
         c = sdr.FieldCount
         While sdr.Read
             For n As Object = 0 To c - 1
@@ -308,8 +308,8 @@ Public Class main
                 If dd(n) Is DBNull.Value Then dd(n) = ""
             Next
         End While
-        i.Dispose()
-        i2.Close()
+        cmd.Dispose()
+        conn.Close()
         Return dd
     End Function
 
@@ -317,7 +317,7 @@ Public Class main
     ''' Worker for one server: it writes an lftp script, runs it, then reports the id on the UI
     ''' thread.
     ''' </summary>
-    Private Sub getdst(ByVal ss As ftpinfo)
+    Private Sub uploadserver(ByVal ss As ftpinfo)
         Dim stream As StreamWriter
         Dim mirror
         Dim dd = ".\cmd\" + ss.id.ToString + ".txt"
@@ -354,7 +354,7 @@ Public Class main
         ' transfer.
         execproc(".\lftp\lftp.exe", " -f """ & dd & """")
 
-        Me.Invoke(New sampleCallDelegate(AddressOf setterm), ss.id.ToString())
+        Me.Invoke(New messageCallDelegate(AddressOf setterm), ss.id.ToString())
 
     End Sub
     'lftpスクリプト用に引数を引用符で囲む
@@ -365,16 +365,16 @@ Public Class main
         Return """" & s.Replace("\", "\\").Replace("""", "\""") & """"
     End Function
     'マルチスレッド開放（クロスすれっど動作用）
-    Private Delegate Sub sampleCallDelegate(ByVal msg As String)
+    Private Delegate Sub messageCallDelegate(ByVal msg As String)
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        Dim maxthreads, availthreads As Integer
-        System.Threading.ThreadPool.GetAvailableThreads(maxthreads, availthreads)
+        Dim freeworkers, freeports As Integer
+        System.Threading.ThreadPool.GetAvailableThreads(freeworkers, freeports)
         ' GetAvailableThreads puts the free worker count in its first argument, so this shows busy
         ' workers. With 3 uploads running it reads 497 and the bar shows 3.
-        ProgressBar1.Value = 500 - maxthreads
+        ProgressBar1.Value = 500 - freeworkers
         '全てのスレッドが実行完了の場合
-        If updatehttp = True And maxthreads = 500 Then
+        If updatehttp = True And freeworkers = 500 Then
             'ビープ音
             Beep()
             updatehttp = False
@@ -515,10 +515,10 @@ Public Class main
         searchurl = "http://www.google.co.jp/search?as_q="
         searchurl = searchurl + encoded + "&hl=ja&num=100&btnG=Google+%E6%A4%9C%E7%B4%A2&as_epq=&as_oq=&as_eq=&lr=&cr=&as_ft=i&as_filetype=&as_qdr=all&as_occt=any&as_dt=i&as_sitesearch=&as_rights="
         BrowserView.Navigate(searchurl)
-        dbconect = False
-        ' Pumps messages until BrowserView_DocumentCompleted sets dbconect. There is no timeout,
+        pageloaded = False
+        ' Pumps messages until BrowserView_DocumentCompleted sets pageloaded. There is no timeout,
         ' and other button clicks can run while this waits.
-        Do While Not dbconect
+        Do While Not pageloaded
             Application.DoEvents()
             Thread.Sleep(10)
             Application.DoEvents()
@@ -543,8 +543,8 @@ Public Class main
         searchurl = "http://search.msn.co.jp/results.aspx?q="
         searchurl = searchurl + encoded + "&first=1&FORM=PORE"
         BrowserView.Navigate(searchurl)
-        dbconect = False
-        Do While Not dbconect
+        pageloaded = False
+        Do While Not pageloaded
             Application.DoEvents()
             Thread.Sleep(10)
             Application.DoEvents()
@@ -557,8 +557,8 @@ Public Class main
                 searchurl = "http://search.msn.co.jp/results.aspx?q="
                 searchurl = searchurl + encoded + "&first=" + Trim(Str(page * 10 + 1)) + "&FORM=PORE"
                 BrowserView.Navigate(searchurl)
-                dbconect = False
-                Do While Not dbconect
+                pageloaded = False
+                Do While Not pageloaded
                     Application.DoEvents()
                     Thread.Sleep(10)
                     Application.DoEvents()
@@ -593,8 +593,8 @@ Public Class main
         searchurl = "http://search.yahoo.co.jp/search?_adv_prop=web&x=op&ei=UTF-8&fr=op&va="
         searchurl = searchurl + encoded + "&va_vt=any&vp_vt=any&vo_vt=any&ve_vt=any&vd=all&vst=0&vf=all&yuragi=on&fl=0&n=100&submit=%E6%A4%9C%E7%B4%A2"
         BrowserView.Navigate(searchurl)
-        dbconect = False
-        Do While Not dbconect
+        pageloaded = False
+        Do While Not pageloaded
             Application.DoEvents()
             Thread.Sleep(10)
             Application.DoEvents()
@@ -688,12 +688,12 @@ Public Class main
         sdr.Close()
         cmd.Dispose()
         conn.Close()
-        Me.Invoke(New sampleCallDelegate(AddressOf setcomplete), info(0))
+        Me.Invoke(New messageCallDelegate(AddressOf setcomplete), info(0))
     End Sub
 
     Private Sub BrowserView_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles BrowserView.DocumentCompleted
         ' This is the flag the rank wait loops poll.
-        dbconect = True
+        pageloaded = True
     End Sub
 
     Private Sub AccessCountButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccessCountButton.Click
@@ -753,7 +753,7 @@ Public Class main
             sdr = cmd.ExecuteReader()
             client = Nothing
             conn.Close()
-            Me.Invoke(New sampleCallDelegate(AddressOf setcomplete2), info(0))
+            Me.Invoke(New messageCallDelegate(AddressOf setcomplete2), info(0))
         End If
     End Sub
 
@@ -819,95 +819,95 @@ Public Class main
     End Sub
 
     Public Sub updateserverinfo(ByVal W)
-        Dim i2 As New OleDbConnection
-        Dim i As OleDbCommand
+        Dim conn As New OleDbConnection
+        Dim cmd As OleDbCommand
         Dim sdr As OleDbDataReader
-        i2.ConnectionString = connectionstring
-        i2.Open() '//------ 処理 ------ //
-        i = i2.CreateCommand
+        conn.ConnectionString = connectionstring
+        conn.Open() '//------ 処理 ------ //
+        cmd = conn.CreateCommand
         ' Jet parameters are positional, so they must be added in the order of the SET list. W(0)
         ' is the id and W(1) to W(9) follow the columns; "" & W(n) turns Nothing into "".
         seldbSQL = "update list set [カテゴリ]=?,[サーバ名]=?,[http]=?,[ftp]=?,[ユーザID]=?,[パスワード]=?,[サーバルート]=?,[ローカルディレクトリ]=?,[キーワード]=?  where id=" & W(0)
         For n As Integer = 1 To 9
-            i.Parameters.AddWithValue("p" + Trim(Str(n)), "" & W(n))
+            cmd.Parameters.AddWithValue("p" + Trim(Str(n)), "" & W(n))
         Next
-        i.CommandText = seldbSQL
-        sdr = i.ExecuteReader()
-        i.Dispose()
-        i2.Close()
+        cmd.CommandText = seldbSQL
+        sdr = cmd.ExecuteReader()
+        cmd.Dispose()
+        conn.Close()
     End Sub
     Public Sub deleteserverinfo(ByVal id)
 
-        Dim i2 As New OleDbConnection
-        Dim i As OleDbCommand
+        Dim conn As New OleDbConnection
+        Dim cmd As OleDbCommand
         Dim sdr As OleDbDataReader
-        i2.ConnectionString = connectionstring
+        conn.ConnectionString = connectionstring
 
-        i2.Open() '//------ 処理 ------ //
-        i = i2.CreateCommand
+        conn.Open() '//------ 処理 ------ //
+        cmd = conn.CreateCommand
         seldbSQL = "delete from list where id=" & id
-        i.CommandText = seldbSQL
+        cmd.CommandText = seldbSQL
 
-        sdr = i.ExecuteReader()
-        i.Dispose()
-        i2.Close()
+        sdr = cmd.ExecuteReader()
+        cmd.Dispose()
+        conn.Close()
         updatelist()
     End Sub
 
     Private Sub DataGridView1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView1.DoubleClick
-        Dim cell As DataGridViewRow
-        Dim selectbox = 0
-        Dim i2 As New OleDbConnection
+        Dim row As DataGridViewRow
+        Dim selectid = 0
+        Dim conn As New OleDbConnection
 
-        For Each cell In Me.DataGridView1.SelectedRows
-            selectbox = DataGridView1.SelectedCells.Item(0).Value
+        For Each row In Me.DataGridView1.SelectedRows
+            selectid = DataGridView1.SelectedCells.Item(0).Value
         Next
         ' Layout passed to setserverinfo: index 0 is the id, and 1 to 9 are the fields in the
         ' order of the SELECT below. updateserverinfo takes the same layout.
-        Dim idheder(20)
-        idheder(0) = selectbox
+        Dim fields(20)
+        fields(0) = selectid
 
-        i2.ConnectionString = connectionstring
-        Dim i As OleDbCommand
+        conn.ConnectionString = connectionstring
+        Dim cmd As OleDbCommand
         Dim sdr As OleDbDataReader
-        i2.Open()
-        i = i2.CreateCommand()
-        i.CommandText = "select [カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list where id=" & selectbox
+        conn.Open()
+        cmd = conn.CreateCommand()
+        cmd.CommandText = "select [カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list where id=" & selectid
 
-        sdr = i.ExecuteReader()
+        sdr = cmd.ExecuteReader()
 
-        Dim dd As Integer = sdr.FieldCount
+        Dim c As Integer = sdr.FieldCount
         While sdr.Read
-            For n As Object = 0 To dd - 1
-                idheder(n + 1) = sdr.Item(n)
-                If idheder(n + 1) Is DBNull.Value Then idheder(n + 1) = ""
+            For n As Object = 0 To c - 1
+                fields(n + 1) = sdr.Item(n)
+                If fields(n + 1) Is DBNull.Value Then fields(n + 1) = ""
             Next
         End While
-        i.Dispose()
-        i2.Close()
-        My.Forms.ServerEditForm.setserverinfo(idheder)
+        cmd.Dispose()
+        conn.Close()
+        My.Forms.ServerEditForm.setserverinfo(fields)
         My.Forms.ServerEditForm.Show()
         Exit Sub
     End Sub
 
 
     Private Sub NewServerButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewServerButton.Click
-        Dim i2 As New OleDbConnection
-        Dim i As OleDbCommand
+        Dim conn As New OleDbConnection
+        Dim cmd As OleDbCommand
         Dim c As Integer
         Dim sdr As OleDbDataReader
         Dim dd(10)
-        i2.ConnectionString = connectionstring
-        i2.Open() '
-        i = i2.CreateCommand()
-        i.CommandText = "insert into list ([カテゴリ],[サーバ名]) values('変更してください','変更してください')"
-        sdr = i.ExecuteReader()
+        conn.ConnectionString = connectionstring
+        conn.Open() '
+        cmd = conn.CreateCommand()
+        cmd.CommandText = "insert into list ([カテゴリ],[サーバ名]) values('変更してください','変更してください')"
+        sdr = cmd.ExecuteReader()
         sdr.Close()
 
         ' The new row is found by its placeholder values. If several placeholder rows exist, the
         ' last one read is opened.
-        i.CommandText = "select id,[カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list where [カテゴリ]='変更してください' and [サーバ名]='変更してください' "
-        sdr = i.ExecuteReader()
+        cmd.CommandText = "select id,[カテゴリ],[サーバ名],[http],[ftp],[ユーザID],[パスワード],[サーバルート],[ローカルディレクトリ],[キーワード] from list where [カテゴリ]='変更してください' and [サーバ名]='変更してください' "
+        sdr = cmd.ExecuteReader()
         '
         c = sdr.FieldCount
         While sdr.Read
@@ -916,8 +916,8 @@ Public Class main
                 If dd(n) Is DBNull.Value Then dd(n) = ""
             Next
         End While
-        i.Dispose()
-        i2.Close()
+        cmd.Dispose()
+        conn.Close()
 
         My.Forms.ServerEditForm.setserverinfo(dd)
         My.Forms.ServerEditForm.Show()
@@ -974,7 +974,7 @@ Public Class main
 
     End Sub
 
-    Private Sub FfftImportMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FfftImportMenuItem.Click
+    Private Sub FfftpImportMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FfftpImportMenuItem.Click
         My.Forms.ToolsForm.ShowDialog()
         updatelist()
     End Sub
@@ -1056,12 +1056,12 @@ Public Class main
             '選択された1つのファイル名を取得
             dlgname = dlg.FileName
 
-            readcvs(dlgname)
+            readcsv(dlgname)
         End If
 
     End Sub
 
-    Public Sub readcvs(ByVal csv As String)
+    Public Sub readcsv(ByVal csv As String)
         'Ｆ：ファイルの入力
         Dim sqlcmd As OleDbCommand
         Dim conn2 As New OleDbConnection
@@ -1071,13 +1071,13 @@ Public Class main
         conn2.ConnectionString = connectionstring
         conn2.Open() '//------ 処理 ------ //
         'Ｆ：読み込んでリストに追加して行く
-        Dim srCliant As New StreamReader(csv)
+        Dim reader As New StreamReader(csv)
         'Ｆ：データ有り
         Dim dd
         ' StreamReader reads UTF-8 by default unless a byte order mark says otherwise.
-        While srCliant.Peek() > -1 'DB取込
+        While reader.Peek() > -1 'DB取込
             'Ｆ：CSV読み込み
-            Dim strReadLine As String = srCliant.ReadLine
+            Dim strReadLine As String = reader.ReadLine
             ' A plain comma split with no quote handling, so a comma inside a value shifts the
             ' fields. Each line needs exactly nine fields.
             dd = strReadLine.Split(",")
@@ -1085,7 +1085,7 @@ Public Class main
             If Not UBound(dd) = 8 Then
                 MsgBox("CSV file read error: " + strReadLine)
                 ' Lines before the bad one have already been inserted.
-                srCliant.Close()
+                reader.Close()
                 conn2.Close()
                 Exit Sub
             End If
@@ -1096,12 +1096,12 @@ Public Class main
             Next
             'Ｃ：DBに追加
             sqlcmd.CommandText = sqlstring
-            Dim atoReader As OleDbDataReader = sqlcmd.ExecuteReader() 'データ--
-            atoReader.Close()  '←忘れずに
+            Dim sdr As OleDbDataReader = sqlcmd.ExecuteReader() 'データ--
+            sdr.Close()  '←忘れずに
             sqlcmd.Dispose()
         End While
         'Ｃ：ファイルクローズ
-        srCliant.Close()
+        reader.Close()
         conn2.Close()
         updatelist()
     End Sub
