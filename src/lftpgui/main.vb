@@ -179,9 +179,8 @@ Public Class main
             My.Forms.RegistrationForm.ShowDialog()
             maxthread = False
         End If
-        ' Timer1_Tick treats 500 free workers as "all done", so this limit and the 500 there must
-        ' stay equal.
-        Dim i = ThreadPool.SetMaxThreads(500, 500)
+        ' Timer1_Tick treats DefaultLimit free workers as "all done".
+        ThreadPool.SetMaxThreads(DefaultLimit, DefaultLimit)
         updatehttp = False
 
         Timer1.Enabled = False
@@ -370,11 +369,10 @@ Public Class main
 
         Dim freeworkers, freeports As Integer
         System.Threading.ThreadPool.GetAvailableThreads(freeworkers, freeports)
-        ' GetAvailableThreads puts the free worker count in its first argument, so this shows busy
-        ' workers. With 3 uploads running it reads 497 and the bar shows 3.
-        ProgressBar1.Value = 500 - freeworkers
+        ' The bar shows busy workers: with 3 uploads running, 497 are free and the bar shows 3.
+        ProgressBar1.Value = DefaultLimit - freeworkers
         '全てのスレッドが実行完了の場合
-        If updatehttp = True And freeworkers = 500 Then
+        If updatehttp = True And freeworkers = DefaultLimit Then
             'ビープ音
             Beep()
             updatehttp = False
@@ -887,7 +885,6 @@ Public Class main
         conn.Close()
         My.Forms.ServerEditForm.setserverinfo(fields)
         My.Forms.ServerEditForm.Show()
-        Exit Sub
     End Sub
 
 
@@ -985,7 +982,6 @@ Public Class main
     Public Sub pdfopen()
         Dim pl As New ProcessStartInfo()
         Dim Process1 As New Process()
-        Dim listResult As New ArrayList()
         Dim path As String = System.Windows.Forms.Application.StartupPath + "\" + "うるとらftp.pdf"
 
         Try
@@ -1018,7 +1014,6 @@ Public Class main
 
     Private Sub PdfHelpMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PdfHelpMenuItem.Click
         pdfopen()
-        Exit Sub
     End Sub
 
     Private Sub CsvImportMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CsvImportMenuItem.Click
