@@ -32,8 +32,7 @@ Public Class HttpCommandClient
             Dim sr As New System.IO.StreamReader(resStream, enc)
             ' Reader and response are closed even when reading the body fails.
             Try
-                Dim html As String = sr.ReadToEnd()
-                Html_file = html
+                Html_file = sr.ReadToEnd()
             Finally
                 sr.Close()
                 webres.Close()
@@ -55,8 +54,7 @@ Public Class HttpCommandClient
         ExecCmd = words
     End Function
     Public Function GetOne(ByVal cmd As String) As String
-        Dim word As String = Html_file(cmd)
-        Return word
+        Return Html_file(cmd)
     End Function
 End Class
 
